@@ -84,14 +84,16 @@ Public Class IniFileAccess
         Return ret
     End Function
 
+    ' The strings are marshalled ByVal: a Declare otherwise copies each one back at its length in
+    ' characters, which cuts a multibyte default such as DefInputTerminalNameJpn off Windows.
     <System.Security.SuppressUnmanagedCodeSecurity()> _
-    Private Declare Auto Function GetPrivateProfileString Lib "KERNEL32.DLL" Alias "GetPrivateProfileString" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, <MarshalAs(UnmanagedType.LPTStr)> ByVal lpReturnedString As StringBuilder, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+    Private Declare Auto Function GetPrivateProfileString Lib "KERNEL32.DLL" Alias "GetPrivateProfileString" (<MarshalAs(UnmanagedType.LPTStr)> ByVal lpAppName As String, <MarshalAs(UnmanagedType.LPTStr)> ByVal lpKeyName As String, <MarshalAs(UnmanagedType.LPTStr)> ByVal lpDefault As String, <MarshalAs(UnmanagedType.LPTStr)> ByVal lpReturnedString As StringBuilder, ByVal nSize As Integer, <MarshalAs(UnmanagedType.LPTStr)> ByVal lpFileName As String) As Integer
 
     <System.Security.SuppressUnmanagedCodeSecurity()> _
     Private Declare Auto Function GetPrivateProfileInt Lib "KERNEL32" Alias "GetPrivateProfileInt" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
 
     <System.Security.SuppressUnmanagedCodeSecurity()> _
-    Private Declare Auto Function GetPrivateProfileSection Lib "KERNEL32.DLL" Alias "GetPrivateProfileSection" (ByVal lpAppName As String, ByVal lpReturnedString As IntPtr, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+    Private Declare Auto Function GetPrivateProfileSection Lib "KERNEL32.DLL" Alias "GetPrivateProfileSection" (ByVal lpAppName As String, ByVal lpReturnedString As IntPtr, ByVal nSize As Integer, <MarshalAs(UnmanagedType.LPTStr)> ByVal lpFileName As String) As Integer
 
     <System.Security.SuppressUnmanagedCodeSecurity()> _
     Private Declare Auto Function WritePrivateProfileString Lib "KERNEL32" Alias "WritePrivateProfileString" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpParameter As String, ByVal lpFileName As String) As Integer

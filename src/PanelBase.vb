@@ -196,4 +196,46 @@ Public Class PanelBase
     End Try
 
   End Sub
+
+    ''' <summary>
+    ''' Single-text layout, as Panel1 has it: the detail text takes the checklist's slot and the
+    ''' picture fills the space down to the next-step hint. Runs after PaneInit.
+    ''' </summary>
+    Protected Sub LayoutSingleText()
+        lblInfoCaseADetail.Left = lblInfoCaseBDetail.Left
+        lblInfoCaseADetail.Top = lblInfoCaseBDetail.Top
+        lblInfoCaseADetail.Height = 51
+        picProcedureImage.Top = lblInfoCaseADetail.Top + lblInfoCaseADetail.Height
+        picProcedureImage.Height = lblInfoNextCtl.Top - picProcedureImage.Top
+    End Sub
+
+    ''' <summary>
+    ''' Shows the title, one detail text and the next-step hint with the checklist hidden. The
+    ''' picture shows only when ShowImage is True.
+    ''' </summary>
+    Protected Sub ShowStepMessage(ByVal Info As String, ByVal Detail As String, ByVal NextCtl As String, ByVal ShowImage As Boolean)
+        lblInfo.Text = Info
+        lblInfoCaseADetail.Text = Detail
+        lblInfoNextCtl.Text = NextCtl
+
+        lblInfoCaseADetail.Visible = True
+        lblInfoCaseBDetail.Visible = False
+        lblInfoCaseBItem1.Visible = False
+        lblInfoCaseBItem1Detail.Visible = False
+        lblInfoCaseBItem2.Visible = False
+        lblInfoCaseBItem2Detail.Visible = False
+        lblInfoCaseBItem3.Visible = False
+        lblInfoCaseBItem3Detail.Visible = False
+        picProcedureImage.Visible = ShowImage
+    End Sub
+
+    ''' <summary>
+    ''' Sets the four wizard buttons at once.
+    ''' </summary>
+    Protected Sub SetWizardButtons(ByVal AllowFirstStep As Boolean, ByVal AllowNext As Boolean, ByVal AllowSetting As Boolean, ByVal AllowClose As Boolean)
+        WzdFrmAllowFirstStep = AllowFirstStep
+        WzdFrmAllowNext = AllowNext
+        WzdFrmAllowSetting = AllowSetting
+        WzdFrmAllowClose = AllowClose
+    End Sub
 End Class
