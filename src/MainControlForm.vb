@@ -125,6 +125,7 @@ Public Class MainControlForm
             Else
                 .InputTerminalName = m_AssistIni.InpTermNameEng
             End If
+            ' Used, unless the registry keeps the step-6 checkbox ticked
             .AssistFunc = OptionData.UseAssistStatus.Used
         End With
         m_RegAssist = New RegAssistManager()
@@ -329,6 +330,7 @@ Public Class MainControlForm
         Dim PjError As Byte = 0
         Dim Elapsed As Integer = 0
 
+        ' A projector that is on already goes straight on to step 4.
         Ret = m_PjCtl.PJGetStatus(m_DevId, StsPower, StsSignal, StsPicmute, StsSndMute, StsOsdMute)
         If Ret < 0 OrElse StsPower = PJ_STATUS_ON Then
             Return Ret
@@ -397,17 +399,21 @@ Public Class MainControlForm
         Loop
 
         Ret = m_PjCtl.PJGetStatus(m_DevId, StsPower, StsSignal, StsPicmute, StsSndMute, StsOsdMute)
-        If Ret >= 0 AndAlso StsPicmute = PJ_STATUS_ON Then
-            Ret = m_PjCtl.PJSetPictureMute(m_DevId, PJ_STATUS_OFF)
-            If Ret >= 0 Then
-                Ret = m_PjCtl.PJGetStatus(m_DevId, StsPower, StsSignal, StsPicmute, StsSndMute, StsOsdMute)
-            End If
-            If Ret >= 0 AndAlso StsPicmute = PJ_STATUS_ON Then
-                Return WizardControlInfo.WizardCondition.ErrPicMuteOn
-            End If
-        End If
         If Ret < 0 Then
             Return Ret
+        End If
+        If StsPicmute = PJ_STATUS_ON Then
+            Ret = m_PjCtl.PJSetPictureMute(m_DevId, PJ_STATUS_OFF)
+            If Ret < 0 Then
+                Return Ret
+            End If
+            Ret = m_PjCtl.PJGetStatus(m_DevId, StsPower, StsSignal, StsPicmute, StsSndMute, StsOsdMute)
+            If Ret < 0 Then
+                Return Ret
+            End If
+            If StsPicmute = PJ_STATUS_ON Then
+                Return WizardControlInfo.WizardCondition.ErrPicMuteOn
+            End If
         End If
 
         If Not WaitSeconds(m_OptionData.InputSwitchChangeAfterWait) Then
