@@ -93,7 +93,7 @@ Public Class IniFileAccess
     Private Declare Auto Function GetPrivateProfileInt Lib "KERNEL32" Alias "GetPrivateProfileInt" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
 
     <System.Security.SuppressUnmanagedCodeSecurity()> _
-    Private Declare Auto Function GetPrivateProfileSection Lib "KERNEL32.DLL" Alias "GetPrivateProfileSection" (ByVal lpAppName As String, ByVal lpReturnedString As IntPtr, ByVal nSize As Integer, <MarshalAs(UnmanagedType.LPTStr)> ByVal lpFileName As String) As Integer
+    Private Declare Auto Function GetPrivateProfileSection Lib "KERNEL32.DLL" Alias "GetPrivateProfileSection" (ByVal lpAppName As String, ByVal lpReturnedString As IntPtr, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
 
     <System.Security.SuppressUnmanagedCodeSecurity()> _
     Private Declare Auto Function WritePrivateProfileString Lib "KERNEL32" Alias "WritePrivateProfileString" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpParameter As String, ByVal lpFileName As String) As Integer
