@@ -61,9 +61,12 @@ Friend Module Harness
                             body(wizard)
                         Finally
                             If Not wizard.IsDisposed Then
+                                ' Closed on step 6, it starts the remote tool: wait until that has recorded.
+                                Dim startsRemoteTool As Boolean = wizard.CurrentPos = WizardControlInfo.CurrentStepVal.Step6
                                 Using New DialogAnswerer(Sub(f) f.DialogResult = DialogResult.OK)
                                     wizard.Close()
                                 End Using
+                                If startsRemoteTool Then RemoteToolArgs(args.Length)
                             End If
                         End Try
                     End Using
