@@ -186,7 +186,7 @@ int GetPrivateProfileInt(const char *app, const char *key, int def, const char *
     /* A missing key or an empty value gives the default; text without digits gives 0. */
     if (GetPrivateProfileString(app, key, "", buf, sizeof buf, file) == 0)
         return def;
-    if ((s[0] == '0' && (s[1] == 'x' || s[1] == 'X')))
+    if (s[0] == '0' && (s[1] == 'x' || s[1] == 'X'))
         return (int)strtol(s + 2, NULL, 16);
     return (int)strtol(s, NULL, 10);
 }
@@ -388,7 +388,7 @@ static int ignore_x_error(Display *d, XErrorEvent *e)
 /* hwnd is an X window of this display; one that is none is on no monitor, and flags decide. */
 int MonitorFromWindow(int hwnd, int flags)
 {
-    RECT r;
+    RECT r, mon[MAX_MONITORS];
     XWindowAttributes wa;
     XErrorHandler old;
     Window child;
@@ -402,7 +402,7 @@ int MonitorFromWindow(int hwnd, int flags)
         XSetErrorHandler(old);
     }
     if (!found)
-        return flags == MONITOR_DEFAULTTONULL || !get_monitors(&r) ? 0 : 1;
+        return flags == MONITOR_DEFAULTTONULL || !get_monitors(mon) ? 0 : 1;
     r.right = r.left + wa.width;
     r.bottom = r.top + wa.height;
     return MonitorFromRect(&r, flags);
