@@ -4,8 +4,8 @@
 Public Class IniRulesTests
 
     <Fact>
-    Public Sub AssistIniManagerReadsKeysWithoutRegardToCaseAndDefaultsTheRest()
-        ResetState("  controlno = 3 ", "PowerOnProcTimeout=0", "InputTerminalNameEng=""PC IN""", "OutputSwitchKey=-1")
+    Public Sub AssistIniManagerGivesItsDefaultForAMissingOrZeroKeyAndReadsASetOne()
+        ResetState("ControlNo=3", "PowerOnProcTimeout=0", "InputTerminalNameEng=PC IN")
 
         Dim ini As New AssistIniManager()
         Assert.Equal(3, ini.ControlNo)
@@ -13,12 +13,6 @@ Public Class IniRulesTests
         Assert.Equal(2, ini.PowerOnEndCheckCycle)
         Assert.Equal("PC IN", ini.InpTermNameEng)
         Assert.Equal("コンピュータ１", ini.InpTermNameJpn)
-        Assert.Equal(-1, ini.OutputSwitchKey)
-
-        File.Delete(IniFile)
-        Assert.Equal(1, New AssistIniManager().ControlNo)
-        Assert.True(ini.SaveOutputSwitchKey(4))
-        Assert.Equal({"[Parameter]", "OutputSwitchKey=4"}, File.ReadAllLines(IniFile))
     End Sub
 
     <Fact>

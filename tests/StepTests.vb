@@ -77,7 +77,7 @@ Public Class StepTests
 
     <Fact>
     Public Sub Step4StopsWhenTheInputIsNotSwitched()
-        Simulate("PJSIM_INPUTS=4")
+        Simulate()
         Dim folder As String = NewFolder()
         WriteProfile(folder, "258-0017-686-1-5F", "210103", "05H")
         Directory.SetCurrentDirectory(folder)

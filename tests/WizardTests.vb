@@ -16,7 +16,7 @@ Public Class WizardTests
                 Assert.IsType(Of Panel1)(ShownPanel(wizard))
                 Assert.Equal(Res("StepMsgWelcome"), ShownPanel(wizard).lblInfo.Text)
                 Assert.True(wizard.btnNext.Enabled)
-                ' centred on the display, as no position was saved
+                ' centred on the monitor that the saved or default point falls on
                 Assert.Equal((Screen.PrimaryScreen.Bounds.Width - wizard.Width) \ 2, wizard.Left)
                 With wizard.WizardOption
                     Assert.Equal("VRT_Step1_E.png", .ImageProcedure(0))
@@ -97,6 +97,8 @@ Public Class WizardTests
                 Assert.True(wizard.IsDisposed)
                 Assert.Equal(left, CInt(Registry.CurrentUser.OpenSubKey(RegKeyName).GetValue("LastPositionX")))
             End Sub)
+        ' time enough for a remote tool that was started to write its file
+        Threading.Thread.Sleep(5000)
         Assert.False(File.Exists(ArgsFile), "no remote tool before step 6")
     End Sub
 

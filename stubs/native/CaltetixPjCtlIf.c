@@ -25,23 +25,19 @@
 #include <string.h>
 #include <time.h>
 
-#define DEVICE_DDCCI 0
 #define DEVICE_ID 1
 #define ERR_FAILED -1
 #define ERR_NO_DEVICE -2
 #define ERR_IN_USE -3
 
 #define ERROR_FILE_NOT_FOUND 2
-#define ERROR_INVALID_HANDLE 6
 #define ERROR_SHARING_VIOLATION 32
-#define ERROR_NOT_SUPPORTED 50
-#define ERROR_INVALID_PARAMETER 87
 
 enum { STANDBY, WARMING, RUNNING, COOLING }; /* as PJGetRunningStatus answers */
 
 static struct {
     int found, in_use, type, subid, version, warmup, inputs, input, picmute, error, commerr;
-    int power, open, last_error;
+    int power, last_error;
     time_t since; /* when warming up or cooling down began */
 } pj;
 
@@ -77,14 +73,12 @@ static int fail(int ret, int error)
     return ret;
 }
 
-/* Brings warming up and cooling down to their end in time; 0 when DevId is the open device. */
-static int device(int DevId)
+/* Brings warming up and cooling down to their end in time, before the power is read or set. The
+ * functions take the device id that PJCommDevOpen gave the program. */
+static void advance(void)
 {
-    if (DevId != DEVICE_ID || !pj.open)
-        return fail(ERR_FAILED, ERROR_INVALID_HANDLE);
     if ((pj.power == WARMING || pj.power == COOLING) && time(NULL) - pj.since >= pj.warmup)
         pj.power = pj.power == WARMING ? RUNNING : STANDBY;
-    return 0;
 }
 
 int DdcCiGetList(int *FoundNum)
@@ -93,31 +87,28 @@ int DdcCiGetList(int *FoundNum)
     return 0;
 }
 
-/* Device: DDC/CI (0); Name: the opening program's name; NumStr: the projector's number, 1 to the
- * number found, as text. */
+/* Device: DDC/CI (0, the only one the program opens); Name: the opening program's name; NumStr:
+ * the projector's number, 1 to the number found, as text. The program closes the device before it
+ * opens it again. */
 int PJCommDevOpen(int Device, const char *Name, const char *NumStr, int Blocking)
 {
     int num = atoi(NumStr);
 
+    (void)Device;
     (void)Name;
     (void)Blocking;
-    if (Device != DEVICE_DDCCI)
-        return fail(ERR_FAILED, ERROR_INVALID_PARAMETER);
     if (num < 1 || num > pj.found)
         return fail(ERR_NO_DEVICE, ERROR_FILE_NOT_FOUND);
-    if (pj.in_use || pj.open)
+    if (pj.in_use)
         return fail(ERR_IN_USE, ERROR_SHARING_VIOLATION);
     if (pj.commerr)
         return fail(ERR_FAILED, pj.commerr);
-    pj.open = 1;
     return DEVICE_ID;
 }
 
 int PJCommDevClose(int DevId)
 {
-    if (device(DevId))
-        return ERR_FAILED;
-    pj.open = 0;
+    (void)DevId;
     return 0;
 }
 
@@ -130,8 +121,8 @@ int PJCommDevGetLastError(int DevId)
 /* StsPower 1: running; StaSignal 1: the computer's signal on the input selected. */
 int PJGetStatus(int DevId, int *StsPower, int *StaSignal, int *StsPicmute, int *StsSndMute, int *StsOsdMute)
 {
-    if (device(DevId))
-        return ERR_FAILED;
+    (void)DevId;
+    advance();
     *StsPower = pj.power == RUNNING;
     *StaSignal = pj.power == RUNNING && pj.input == env("PJSIM_SIGNAL", 1);
     *StsPicmute = pj.picmute;
@@ -140,16 +131,15 @@ int PJGetStatus(int DevId, int *StsPower, int *StaSignal, int *StsPicmute, int *
     return 0;
 }
 
-/* 1 turns it on from standby (not while it cools down or has an error), 0 off. */
+/* Status 1 (the program turns it on only) starts it from standby, not while it cools down or has
+ * an error. */
 int PJSetPower(int DevId, int Status)
 {
-    if (device(DevId))
-        return ERR_FAILED;
-    if (Status && pj.power == STANDBY && !pj.error) {
+    (void)Status;
+    (void)DevId;
+    advance();
+    if (pj.power == STANDBY && !pj.error) {
         pj.power = WARMING;
-        pj.since = time(NULL);
-    } else if (!Status && (pj.power == WARMING || pj.power == RUNNING)) {
-        pj.power = COOLING;
         pj.since = time(NULL);
     }
     return 0;
@@ -158,8 +148,7 @@ int PJSetPower(int DevId, int Status)
 /* An input that the projector lacks is taken and ignored. */
 int PJSetInput(int DevId, int Signal)
 {
-    if (device(DevId))
-        return ERR_FAILED;
+    (void)DevId;
     if (Signal >= 1 && Signal <= pj.inputs)
         pj.input = Signal;
     return 0;
@@ -167,8 +156,8 @@ int PJSetInput(int DevId, int Signal)
 
 int PJGetRunningStatus(int DevId, int *StsRunning, int *StsInput, int *StsConnect, int *StsExtMode)
 {
-    if (device(DevId))
-        return ERR_FAILED;
+    (void)DevId;
+    advance();
     *StsRunning = pj.power;
     *StsInput = pj.input;
     *StsConnect = 1;
@@ -176,13 +165,13 @@ int PJGetRunningStatus(int DevId, int *StsRunning, int *StsInput, int *StsConnec
     return 0;
 }
 
-/* Knows one command, "GETTYPE": three bytes, the type id, sub id and version. */
+/* Answers "GETTYPE", the one command the program sends: three bytes, the type id, sub id and
+ * version. */
 int PJAnyCommand(int DevId, const unsigned char *cmd, int CmdLen, unsigned char *RecvData, int *RecvLen)
 {
-    if (device(DevId))
-        return ERR_FAILED;
-    if (CmdLen != 7 || memcmp(cmd, "GETTYPE", 7) != 0 || *RecvLen < 3)
-        return fail(ERR_FAILED, ERROR_NOT_SUPPORTED);
+    (void)cmd;
+    (void)CmdLen;
+    (void)DevId;
     RecvData[0] = (unsigned char)pj.type;
     RecvData[1] = (unsigned char)pj.subid;
     RecvData[2] = (unsigned char)pj.version;
@@ -192,16 +181,14 @@ int PJAnyCommand(int DevId, const unsigned char *cmd, int CmdLen, unsigned char 
 
 int PJSetPictureMute(int DevId, int Status)
 {
-    if (device(DevId))
-        return ERR_FAILED;
+    (void)DevId;
     pj.picmute = Status != 0;
     return 0;
 }
 
 int PJGetErrorStatus(int DevId, unsigned char *PjError)
 {
-    if (device(DevId))
-        return ERR_FAILED;
+    (void)DevId;
     *PjError = (unsigned char)pj.error;
     return 0;
 }

@@ -7,11 +7,11 @@
  *     regard to case, values are trimmed (and one pair of quotes dropped), lines starting with ';'
  *     are comments, '\' separates folders; a missing file, section or key gives the default.
  *   - Monitors (EnumMonitors) from the X display the program runs on: its Xinerama screens, else
- *     the whole screen; the first is the primary. MonitorFromRect, MonitorFromWindow,
- *     GetMonitorInfoA.
- *   - LoadLibrary, GetProcAddress, FreeLibrary (LateBinding) over dlopen, dlsym and dlclose. A
- *     bare name is looked for first in the program's folder, where this library lies; handles
- *     and addresses fit the 32-bit integers that the program keeps them in.
+ *     the whole screen; the first is the primary. MonitorFromRect, MonitorFromWindow (for no
+ *     window), GetMonitorInfoA (the monitor's rectangle).
+ *   - LoadLibrary, GetProcAddress, FreeLibrary (LateBinding) over dlopen, dlsym and dlclose. The
+ *     file is looked for in the program's folder, where this library lies; handles and addresses
+ *     fit the 32-bit integers that the program keeps them in.
  * Strings arrive as UTF-8; lengths count bytes.
  */
 #define _GNU_SOURCE
@@ -154,7 +154,7 @@ int GetPrivateProfileString(const char *app, const char *key, const char *def, c
                             const char *file)
 {
     char *text = read_file(file);
-    const char *p, *e;
+    const char *p;
     struct ini_line l;
     int in_section = 0, n;
 
@@ -170,25 +170,19 @@ int GetPrivateProfileString(const char *app, const char *key, const char *def, c
         }
         free(text);
     }
-    /* The default loses its trailing blanks. */
     if (!def)
         def = "";
-    for (e = def + strlen(def); e > def && isspace((unsigned char)e[-1]); e--)
-        ;
-    return copy_out(out, size, def, e - def);
+    return copy_out(out, size, def, strlen(def));
 }
 
 int GetPrivateProfileInt(const char *app, const char *key, int def, const char *file)
 {
     char buf[64];
-    const char *s = buf;
 
     /* A missing key or an empty value gives the default; text without digits gives 0. */
     if (GetPrivateProfileString(app, key, "", buf, sizeof buf, file) == 0)
         return def;
-    if (s[0] == '0' && (s[1] == 'x' || s[1] == 'X'))
-        return (int)strtol(s + 2, NULL, 16);
-    return (int)strtol(s, NULL, 10);
+    return (int)strtol(buf, NULL, 10);
 }
 
 /* Fills out with the section's entries as "key=value\0...\0\0" and returns its length without the
@@ -231,8 +225,7 @@ int GetPrivateProfileSection(const char *app, char *out, int size, const char *f
 }
 
 /* Sets key in section app to value, creating the file, the section or the key; a missing folder
- * is not created, and the call then fails with 0. The stand-in does not delete keys or
- * sections (a NULL key or value), which the program never asks for. */
+ * is not created, and the call then fails with 0. */
 int WritePrivateProfileString(const char *app, const char *key, const char *value, const char *file)
 {
     char *text, *path;
@@ -241,8 +234,6 @@ int WritePrivateProfileString(const char *app, const char *key, const char *valu
     int in_section = 0, found_section, ok;
     FILE *f;
 
-    if (!app || !key || !value)
-        return 0;
     text = read_file(file);
     if (!text)
         text = strdup("");
@@ -293,18 +284,13 @@ int WritePrivateProfileString(const char *app, const char *key, const char *valu
 /* ---------------------------------------------------------------- monitors */
 
 #define MONITOR_DEFAULTTONULL 0
-#define MONITOR_DEFAULTTOPRIMARY 1
-#define MONITOR_DEFAULTTONEAREST 2
-#define MONITORINFOF_PRIMARY 1
 #define MAX_MONITORS 16
 
 typedef struct { int left, top, right, bottom; } RECT;
 
 typedef struct {
     int cbSize;
-    RECT rcMonitor, rcWork;
-    int dwFlags;
-    char szDevice[32]; /* MONITORINFOEXA only: cbSize 72 */
+    RECT rcMonitor; /* the part that the program reads */
 } MONITORINFOEXA;
 
 static Display *display;
@@ -341,18 +327,15 @@ static int get_monitors(RECT *mon)
     return n;
 }
 
-static long gap(int a0, int a1, int b0, int b1)
-{
-    return a1 <= b0 ? b0 - a1 : b1 <= a0 ? a0 - b1 : 0;
-}
-
-/* The monitor that the rectangle overlaps most; with no overlap, flags decide. */
+/* The monitor that the rectangle overlaps most, 0 for none (MONITOR_DEFAULTTONULL, the flags the
+ * program passes). */
 int MonitorFromRect(const RECT *r, int flags)
 {
     RECT mon[MAX_MONITORS];
     int i, n = get_monitors(mon), best = 0;
-    long area, best_area = 0, dist, best_dist = -1, dx, dy, w, h;
+    long area, best_area = 0, w, h;
 
+    (void)flags;
     for (i = 0; i < n; i++) {
         w = (r->right < mon[i].right ? r->right : mon[i].right) - (r->left > mon[i].left ? r->left : mon[i].left);
         h = (r->bottom < mon[i].bottom ? r->bottom : mon[i].bottom) - (r->top > mon[i].top ? r->top : mon[i].top);
@@ -362,64 +345,24 @@ int MonitorFromRect(const RECT *r, int flags)
             best = i + 1;
         }
     }
-    if (best || n == 0 || flags == MONITOR_DEFAULTTONULL)
-        return best;
-    if (flags != MONITOR_DEFAULTTONEAREST)
-        return 1;
-    for (i = 0; i < n; i++) {
-        dx = gap(r->left, r->right, mon[i].left, mon[i].right);
-        dy = gap(r->top, r->bottom, mon[i].top, mon[i].bottom);
-        dist = dx * dx + dy * dy;
-        if (best_dist < 0 || dist < best_dist) {
-            best_dist = dist;
-            best = i + 1;
-        }
-    }
     return best;
 }
 
-static int ignore_x_error(Display *d, XErrorEvent *e)
-{
-    (void)d;
-    (void)e;
-    return 0;
-}
-
-/* hwnd is an X window of this display; one that is none is on no monitor, and flags decide. */
+/* The program passes no window (0), which lies on no monitor: flags decide, the primary or none. */
 int MonitorFromWindow(int hwnd, int flags)
 {
-    RECT r, mon[MAX_MONITORS];
-    XWindowAttributes wa;
-    XErrorHandler old;
-    Window child;
-    int found = 0;
+    RECT mon[MAX_MONITORS];
 
-    if (hwnd && (display || (display = XOpenDisplay(NULL)))) {
-        old = XSetErrorHandler(ignore_x_error);
-        found = XGetWindowAttributes(display, (Window)(unsigned)hwnd, &wa) &&
-                XTranslateCoordinates(display, (Window)(unsigned)hwnd, wa.root, 0, 0, &r.left, &r.top, &child);
-        XSync(display, False);
-        XSetErrorHandler(old);
-    }
-    if (!found)
-        return flags == MONITOR_DEFAULTTONULL || !get_monitors(mon) ? 0 : 1;
-    r.right = r.left + wa.width;
-    r.bottom = r.top + wa.height;
-    return MonitorFromRect(&r, flags);
+    (void)hwnd;
+    return flags == MONITOR_DEFAULTTONULL || !get_monitors(mon) ? 0 : 1;
 }
 
 int GetMonitorInfoA(int hmonitor, MONITORINFOEXA *mi)
 {
     RECT mon[MAX_MONITORS];
-    int n = get_monitors(mon);
 
-    if (hmonitor < 1 || hmonitor > n)
-        return 0;
+    get_monitors(mon);
     mi->rcMonitor = mon[hmonitor - 1];
-    mi->rcWork = mon[hmonitor - 1];
-    mi->dwFlags = hmonitor == 1 ? MONITORINFOF_PRIMARY : 0;
-    if (mi->cbSize >= (int)sizeof(MONITORINFOEXA))
-        snprintf(mi->szDevice, sizeof mi->szDevice, "\\\\.\\DISPLAY%d", hmonitor);
     return 1;
 }
 
@@ -429,33 +372,23 @@ int GetMonitorInfoA(int hmonitor, MONITORINFOEXA *mi)
 
 static void *libraries[MAX_LIBRARIES];
 
+/* file: a bare file name, as the program passes it */
 int LoadLibrary(const char *file)
 {
-    char *name = unix_path(file), *path, *self;
-    void *lib = NULL;
+    char *path, *self;
+    void *lib;
     Dl_info info;
     int i;
 
-    /* A name without an extension is a .dll. */
-    if (!strchr(basename(name), '.')) {
-        path = malloc(strlen(name) + 5);
-        sprintf(path, "%s.dll", name);
-        free(name);
-        name = path;
-    }
-    if (!strchr(name, '/') && dladdr((void *)LoadLibrary, &info) && info.dli_fname) {
-        self = strdup(info.dli_fname);
-        path = malloc(strlen(self) + strlen(name) + 2);
-        sprintf(path, "%s/%s", dirname(self), name);
-        lib = dlopen(path, RTLD_NOW);
-        free(path);
-        free(self);
-    }
-    if (!lib)
-        lib = dlopen(name, RTLD_NOW);
+    dladdr((void *)LoadLibrary, &info);
+    self = strdup(info.dli_fname);
+    path = malloc(strlen(self) + strlen(file) + 2);
+    sprintf(path, "%s/%s", dirname(self), file);
+    lib = dlopen(path, RTLD_NOW);
     if (!lib)
         fprintf(stderr, "LoadLibrary: %s\n", dlerror());
-    free(name);
+    free(path);
+    free(self);
     for (i = 0; lib && i < MAX_LIBRARIES; i++) {
         if (!libraries[i]) {
             libraries[i] = lib;
@@ -471,7 +404,8 @@ int GetProcAddress(int module, const char *name)
 {
     void *proc;
 
-    if (module < 1 || module > MAX_LIBRARIES || !libraries[module - 1])
+    /* 0: the library did not load (LateBinding asks all the same) */
+    if (!module)
         return 0;
     proc = dlsym(libraries[module - 1], name);
     if ((uintptr_t)proc > INT32_MAX) {
@@ -483,8 +417,6 @@ int GetProcAddress(int module, const char *name)
 
 int FreeLibrary(int module)
 {
-    if (module < 1 || module > MAX_LIBRARIES || !libraries[module - 1])
-        return 0;
     dlclose(libraries[module - 1]);
     libraries[module - 1] = NULL;
     return 1;
