@@ -23,6 +23,36 @@ Friend Module Harness
 
     Private ReadOnly Strings As New ResourceAccess("VirtualRemoteToolAssist")
 
+    ''' <summary>The INI file's content (Nothing: no file) and the key's values (Nothing: no key) that the test run found</summary>
+    Private ReadOnly FoundIni As Byte() = If(File.Exists(IniFile), File.ReadAllBytes(IniFile), Nothing)
+    Private ReadOnly FoundValues As Dictionary(Of String, Tuple(Of Object, RegistryValueKind)) = ReadKey()
+
+    ''' <summary>
+    ''' What the test run found is put back when it ends: xunit runs the tests in an AppDomain of
+    ''' their own, which is unloaded then (ProcessExit is raised in the default AppDomain only).
+    ''' </summary>
+    Sub New()
+        AddHandler AppDomain.CurrentDomain.DomainUnload, AddressOf PutBackFound
+    End Sub
+
+    Private Function ReadKey() As Dictionary(Of String, Tuple(Of Object, RegistryValueKind))
+        Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(RegKeyName)
+            If key Is Nothing Then Return Nothing
+            Return key.GetValueNames().ToDictionary(Function(name) name, Function(name) Tuple.Create(key.GetValue(name), key.GetValueKind(name)))
+        End Using
+    End Function
+
+    Private Sub PutBackFound(ByVal sender As Object, ByVal e As EventArgs)
+        If FoundIni Is Nothing Then File.Delete(IniFile) Else File.WriteAllBytes(IniFile, FoundIni)
+        Registry.CurrentUser.DeleteSubKeyTree(RegKeyName, False)
+        If FoundValues Is Nothing Then Return
+        Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(RegKeyName)
+            For Each value As KeyValuePair(Of String, Tuple(Of Object, RegistryValueKind)) In FoundValues
+                key.SetValue(value.Key, value.Value.Item1, value.Value.Item2)
+            Next
+        End Using
+    End Sub
+
     ''' <summary>
     ''' A clean start: an INI file with these lines in [Parameter], no registry values, the
     ''' simulated projector's defaults with a warm-up of one second, the program's folder as the
