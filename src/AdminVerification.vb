@@ -37,6 +37,10 @@ Public Class AdminVerification
       ) As Integer
     End Function
 
+    <DllImport("Netapi32.dll")> _
+    Private Shared Function NetApiBufferFree(ByVal Buffer As IntPtr) As Integer
+    End Function
+
     ''' <summary>
     ''' IsInRole tests the current process token, so under UAC a non-elevated administrator account
     ''' returns False.
@@ -82,6 +86,7 @@ Public Class AdminVerification
         Dim rTypes(-1) As LOCALGROUP_USERS_INFO_0
 
         Dim pTmp As IntPtr
+        Dim pFirst As IntPtr
 
         Dim RetVal As Integer
 
@@ -97,6 +102,7 @@ Public Class AdminVerification
         If RetVal = NET_API_STATUS.NERR_Success OrElse _
             RetVal = NET_API_STATUS.ERROR_MORE_DATA Then
             'データを取得できた場合の処理
+            pFirst = pBuf
 
             ReDim rTypes(readby)
             ' ReDim takes an upper bound, so the array holds readby + 1 slots. GroupCount tells
@@ -115,12 +121,14 @@ Public Class AdminVerification
                                 LOCALGROUP_USERS_INFO_0)
                 ' Each entry is one fixed-size record holding a string pointer, so the pointer
                 ' steps by that size to reach the next entry.
-                pBuf = New IntPtr(pBuf.ToInt32 + _
+                pBuf = New IntPtr(pBuf.ToInt64 + _
                     Marshal.SizeOf(GetType(LOCALGROUP_USERS_INFO_0)))
                 '配列にグループ名を格納
                 LocalGroupUsers(i) = rTypes(i).strGroupname
                 GroupCount = GroupCount + 1
             Next i
+            ' The names were copied out above, so the buffer that the API allocated is freed.
+            NetApiBufferFree(pFirst)
         End If
 
         Return RetVal

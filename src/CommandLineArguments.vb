@@ -64,7 +64,8 @@ Friend Class CommandLineArguments
             End If
 
             'Check "-" or "/"
-            str_args = str_arg.Substring(0, 1)
+            ' Left gives "" for an empty argument, which is no switch.
+            str_args = Left(str_arg, 1)
 
             ' A switch may start with "-" or "/", and the rest is uppercased, so "-wizard" and
             ' "/WIZARD" both match.

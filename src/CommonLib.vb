@@ -21,13 +21,13 @@ Friend Module CommonLib
     End Sub
 
     ''' <summary>
-    ''' Decodes the whole array as UTF-8, so any trailing zero bytes come back as NUL characters.
+    ''' Decodes the first dlen bytes of the array as UTF-8.
     ''' </summary>
     Public Function MyStrConv(ByRef ByteArray() As Byte, ByVal dlen As Integer) As String
 
         Dim cDouble As New System.Text.UTF8Encoding()
 
-        MyStrConv = cDouble.GetString(ByteArray)
+        MyStrConv = cDouble.GetString(ByteArray, 0, dlen)
 
     End Function
 

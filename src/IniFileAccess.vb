@@ -49,7 +49,8 @@ Public Class IniFileAccess
         Dim sWorData As String
         Dim Ret As Integer
         Try
-            hMem = Marshal.AllocHGlobal(32767)
+            ' The size passed counts characters, so the block holds 32767 of them.
+            hMem = Marshal.AllocHGlobal(32767 * Marshal.SystemDefaultCharSize)
             Ret = GetPrivateProfileSection(SelectionName, hMem, 32767, IniFilePath)
             If Ret <> 0 Then
                 ' Ret counts the characters copied, leaving out only the final null. Taking Ret -

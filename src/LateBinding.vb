@@ -8,14 +8,14 @@ Public Class LateBinding
     Implements IDisposable
 
     Private Declare Function LoadLibrary Lib "kernel32" Alias "LoadLibrary" _
-        (ByVal lpLibFileName As String) As Integer
+        (ByVal lpLibFileName As String) As IntPtr
 
     Private Declare Function FreeLibrary Lib "kernel32" Alias "FreeLibrary" _
-        (ByVal hLibModule As Integer) As Integer
+        (ByVal hLibModule As IntPtr) As Integer
 
     Private Declare Function GetProcAddress Lib "kernel32" Alias "GetProcAddress" _
-        (ByVal hModule As Integer, _
-        ByVal lpProcName As String) As Integer
+        (ByVal hModule As IntPtr, _
+        ByVal lpProcName As String) As IntPtr
 
     Dim hLib As IntPtr
     Dim component As System.ComponentModel.Component
@@ -24,6 +24,7 @@ Public Class LateBinding
     Public Sub New(ByVal filename As String)
         hLib = LoadLibrary(filename)
         If hLib = IntPtr.Zero Then
+            Throw New DllNotFoundException(filename)
         End If
     End Sub
 
@@ -33,11 +34,11 @@ Public Class LateBinding
     ''' </summary>
     Public Function GetDelegate(ByVal procName As String, _
         ByVal delegateType As Type) As System.Delegate
-        Dim tmp As Integer = GetProcAddress(CInt(hLib), procName)
+        Dim tmp As IntPtr = GetProcAddress(hLib, procName)
 
-        If (tmp <> 0) Then
+        If (tmp <> IntPtr.Zero) Then
             Dim d As System.Delegate
-            d = Marshal.GetDelegateForFunctionPointer(CType(tmp, IntPtr), _
+            d = Marshal.GetDelegateForFunctionPointer(tmp, _
                 delegateType)
 
             Return d
@@ -65,7 +66,7 @@ Public Class LateBinding
             ' Runs at most once per instance because of the disposed flag. Delegates obtained
             ' earlier must not be called afterwards.
             If hLib <> IntPtr.Zero Then
-                FreeLibrary(CInt(hLib))
+                FreeLibrary(hLib)
             End If
         End If
 

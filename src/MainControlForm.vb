@@ -493,9 +493,10 @@ Public Class MainControlForm
             '引数を作る
             For Each arg In My.Application.CommandLineArgs
                 Console.WriteLine(arg)
-                ' Arguments are joined with spaces and no quoting, so a and b give " a b".
-                ' With no arguments, parameters stays Nothing.
-                parameters = parameters & " " & arg
+                ' Each argument is put in quotes, with its quotes and the backslashes before them
+                ' escaped, so the tool gets the same arguments, spaces included. With no
+                ' arguments, parameters stays Nothing.
+                parameters = parameters & " """ & Regex.Replace(Regex.Replace(arg, "(\\*)""", "$1$1\"""), "(\\+)$", "$1$1") & """"
             Next
 
 

@@ -379,10 +379,9 @@ Public Class ProfileManeger
             'INIファイルのModelsセクション“<カテゴリ><サブカテゴリ><VersionNo><ExtraVersion>=<モデル記号>”について、
             '読み込んだカテゴリ・サブカテゴリ・VersionNoから該当するモデル記号を検索する。
             ModelCode = ((Type * 65536) + (SubId * 256) + (Version))
-            ' "X" gives uppercase hex without leading zeros and without the extra version. Type
-            ' 10, SubId 1, Version 2 gives "A0102", so the Models key must be written in that same
-            ' form to be found.
-            sModelKey = ModelCode.ToString("X")
+            ' "X6" gives six uppercase hex digits without the extra version. Type 10, SubId 1,
+            ' Version 2 gives "0A0102", the 6-digit form of the Models key.
+            sModelKey = ModelCode.ToString("X6")
             sModelCode = IniAccess.GetProfileString(SECTION_MODELS, sModelKey, "")
 
             ' In VB an empty string equals Nothing, so an empty model name also counts as no
@@ -524,9 +523,8 @@ Public Class ProfileManeger
                 sName = IniAccess.GetProfileString(sSection, sKey, Nothing)
                 If sName <> Nothing Then
                     ComPos = sName.IndexOf(",")
-                    ' ComPos is tested as a Boolean, so -1 (no comma) also goes to Split, which
-                    ' then yields the whole value as one field.
-                    If ComPos Then
+                    ' A comma anywhere, the first character included, splits the value.
+                    If ComPos >= 0 Then
                         ailsTmp = Split(sName, ",")
                     Else
                         ReDim ailsTmp(0)

@@ -49,6 +49,10 @@ Public Class IniRulesTests
         Assert.Equal("X1.png", options.ImageProcedure(0))
         Assert.Equal("VRT_Step2_E.png", options.ImageProcedure(1))
         Assert.Equal("PC入力", options.InputTerminalName)
+
+        ' A type below 10 hex is keyed with its leading zero.
+        WriteProfile(folder, "258-0017-686-1-5F", "0A0102", "0AH")
+        Assert.True(New ProfileManeger().GetProfileData(&HA, 1, 2, options, New LanguageCodeTable()))
     End Sub
 
 End Class

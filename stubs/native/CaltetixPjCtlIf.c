@@ -18,8 +18,7 @@
  * The answers follow from that state and the calls: power on warms up, then runs; the input
  * changes when it is set to one the projector has; the signal shows while it runs on the input
  * that carries it. Returns: 0 or a device id on success, negative on failure, with the reason from
- * PJCommDevGetLastError (Windows error codes). Linked low in memory (Makefile), as the program keeps
- * export addresses in 32-bit integers.
+ * PJCommDevGetLastError (Windows error codes).
  */
 #include <stdlib.h>
 #include <string.h>

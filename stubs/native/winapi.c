@@ -10,15 +10,13 @@
  *     the whole screen; the first is the primary. MonitorFromRect, MonitorFromWindow (for no
  *     window), GetMonitorInfoA (the monitor's rectangle).
  *   - LoadLibrary, GetProcAddress, FreeLibrary (LateBinding) over dlopen, dlsym and dlclose. The
- *     file is looked for in the program's folder, where this library lies; handles and addresses
- *     fit the 32-bit integers that the program keeps them in.
+ *     file is looked for in the program's folder, where this library lies.
  * Strings arrive as UTF-8; lengths count bytes.
  */
 #define _GNU_SOURCE
 #include <ctype.h>
 #include <dlfcn.h>
 #include <libgen.h>
-#include <stdint.h>
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
@@ -368,17 +366,12 @@ int GetMonitorInfoA(int hmonitor, MONITORINFOEXA *mi)
 
 /* ---------------------------------------------------------------- libraries */
 
-#define MAX_LIBRARIES 64
-
-static void *libraries[MAX_LIBRARIES];
-
 /* file: a bare file name, as the program passes it */
-int LoadLibrary(const char *file)
+void *LoadLibrary(const char *file)
 {
     char *path, *self;
     void *lib;
     Dl_info info;
-    int i;
 
     dladdr((void *)LoadLibrary, &info);
     self = strdup(info.dli_fname);
@@ -389,35 +382,16 @@ int LoadLibrary(const char *file)
         fprintf(stderr, "LoadLibrary: %s\n", dlerror());
     free(path);
     free(self);
-    for (i = 0; lib && i < MAX_LIBRARIES; i++) {
-        if (!libraries[i]) {
-            libraries[i] = lib;
-            return i + 1;
-        }
-    }
-    if (lib)
-        dlclose(lib);
-    return 0;
+    return lib;
 }
 
-int GetProcAddress(int module, const char *name)
+void *GetProcAddress(void *module, const char *name)
 {
-    void *proc;
-
-    /* 0: the library did not load (LateBinding asks all the same) */
-    if (!module)
-        return 0;
-    proc = dlsym(libraries[module - 1], name);
-    if ((uintptr_t)proc > INT32_MAX) {
-        fprintf(stderr, "GetProcAddress: %s lies above the 32-bit addresses the program keeps\n", name);
-        return 0;
-    }
-    return (int)(uintptr_t)proc;
+    return dlsym(module, name);
 }
 
-int FreeLibrary(int module)
+int FreeLibrary(void *module)
 {
-    dlclose(libraries[module - 1]);
-    libraries[module - 1] = NULL;
+    dlclose(module);
     return 1;
 }
