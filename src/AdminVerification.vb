@@ -56,10 +56,9 @@ Public Class AdminVerification
         Dim strLocalGroupUsers(-1) As String
         Dim nGroupCount As Integer = 0
         Dim nGroupIndex As Integer
-        Dim lngResult As Integer
         ' The status code is not inspected. When the call fails, nGroupCount stays 0 and the
         ' result is False.
-        lngResult = Me.UserGetLocalGroups(strUsers, nGroupCount, strLocalGroupUsers)
+        Me.UserGetLocalGroups(strUsers, nGroupCount, strLocalGroupUsers)
         For nGroupIndex = 0 To nGroupCount - 1
             ' Matches only the exact, case-sensitive group name "Administrators".
             If strLocalGroupUsers(nGroupIndex) = "Administrators" Then
@@ -77,15 +76,12 @@ Public Class AdminVerification
     Private Function UserGetLocalGroups(ByVal strUserName As String, ByRef GroupCount As Integer, ByRef LocalGroupUsers() As String) As Integer
 
         Dim pBuf As IntPtr
-        Dim res As Integer
         Dim readby As Integer
         Dim total As Integer
 
         Dim i As Integer
-        Dim info As LOCALGROUP_USERS_INFO_0
         Dim rTypes(-1) As LOCALGROUP_USERS_INFO_0
 
-        Dim pTmp As IntPtr
         Dim pFirst As IntPtr
 
         Dim RetVal As Integer
@@ -111,9 +107,8 @@ Public Class AdminVerification
             GroupCount = 0
 
             For i = 0 To readby - 1
-                pTmp = IntPtr.Zero
                 ' Stops reading if the buffer pointer is null.
-                If pTmp.Equals(pBuf) Then
+                If pBuf = IntPtr.Zero Then
                     Exit For
                 End If
                 rTypes(i) = CType(Marshal.PtrToStructure(pBuf, _

@@ -14,9 +14,8 @@ Friend Module CommonLib
     Public Sub StrToByte(ByRef ByteBuff() As Byte, ByRef Src As String)
 
         Dim cDouble As New System.Text.ASCIIEncoding()
-        Dim ret As Integer
 
-        ret = cDouble.GetBytes(Src, 0, Src.Length, ByteBuff, 0)
+        cDouble.GetBytes(Src, 0, Src.Length, ByteBuff, 0)
 
     End Sub
 

@@ -71,7 +71,7 @@ Friend Module EnumMonitors
 			' GetMonitorInfo reads cbSize to tell which structure it was given. 72 is the ANSI
 			' extended form: 4 + 16 + 16 + 4 bytes plus a 32-byte device name.
 			udtMonInf.cbSize = 72
-			Dim infoRet As Integer = GetMonitorInfo(retval, udtMonInf)
+			GetMonitorInfo(retval, udtMonInf)
 		End If
 		GetDisplayMonitorInfo = retval
 	End Function
@@ -87,7 +87,7 @@ Friend Module EnumMonitors
 		retval = MonitorFromRect(rcWork, dwFlags)
 		If retval <> 0 Then
 			udtMonInf.cbSize = 72
-			Dim infoRet As Integer = GetMonitorInfo(retval, udtMonInf)
+			GetMonitorInfo(retval, udtMonInf)
 		End If
 		GetDisplayMonitorInfoFromRect = retval
 	End Function

@@ -135,9 +135,9 @@ Public Class LanguageCodeTable
 
         'レジストリのデフォルトエンコーディング値
         m_colInitialEncodingString = New SortedList
-        m_colInitialEncodingString.Add(LANGUAGE_CODE.LC_ENGLISH, New String("us-ascii"))
-        m_colInitialEncodingString.Add(LANGUAGE_CODE.LC_JAPANESE, New String("shift_jis"))
-        m_colInitialEncodingString.Add(LANGUAGE_CODE.LC_CHINESE, New String("x-cp20936"))
+        m_colInitialEncodingString.Add(LANGUAGE_CODE.LC_ENGLISH, "us-ascii")
+        m_colInitialEncodingString.Add(LANGUAGE_CODE.LC_JAPANESE, "shift_jis")
+        m_colInitialEncodingString.Add(LANGUAGE_CODE.LC_CHINESE, "x-cp20936")
 
 
         'GPJのコードページ値
@@ -157,15 +157,15 @@ Public Class LanguageCodeTable
 
         '文字コード/カルチャー文字列
         m_colCultureString = New SortedList
-        m_colCultureString.Add(LANGUAGE_CODE.LC_ENGLISH, New String("en-US"))
-        m_colCultureString.Add(LANGUAGE_CODE.LC_JAPANESE, New String("ja-JP"))
-        m_colCultureString.Add(LANGUAGE_CODE.LC_CHINESE, New String("zh-CN"))
+        m_colCultureString.Add(LANGUAGE_CODE.LC_ENGLISH, "en-US")
+        m_colCultureString.Add(LANGUAGE_CODE.LC_JAPANESE, "ja-JP")
+        m_colCultureString.Add(LANGUAGE_CODE.LC_CHINESE, "zh-CN")
 
         'コマンドライン指定文字列/言語コード
         m_colLanguageCodeArg = New SortedList
-        m_colLanguageCodeArg.Add(LANGUAGE_CODE.LC_ENGLISH, New String(LANG_CODE_CHARA_ENG))
-        m_colLanguageCodeArg.Add(LANGUAGE_CODE.LC_JAPANESE, New String(LANG_CODE_CHARA_JPN))
-        m_colLanguageCodeArg.Add(LANGUAGE_CODE.LC_CHINESE, New String(LANG_CODE_CHARA_CHI))
+        m_colLanguageCodeArg.Add(LANGUAGE_CODE.LC_ENGLISH, LANG_CODE_CHARA_ENG)
+        m_colLanguageCodeArg.Add(LANGUAGE_CODE.LC_JAPANESE, LANG_CODE_CHARA_JPN)
+        m_colLanguageCodeArg.Add(LANGUAGE_CODE.LC_CHINESE, LANG_CODE_CHARA_CHI)
 
     End Sub
 #End Region
@@ -185,10 +185,7 @@ Public Class LanguageCodeTable
             int = 0
         End If
 
-        Dim box As IntBox
-        box = CType(m_colInitialEncodingInt.GetByIndex(int), IntBox)
-
-        Return box.m_Number
+        Return CType(m_colInitialEncodingInt.GetByIndex(int), IntBox).m_Number
     End Function
 
 
@@ -200,10 +197,7 @@ Public Class LanguageCodeTable
             int = 0
         End If
 
-        Dim str As String
-        str = CStr(m_colInitialEncodingString.GetByIndex(int))
-
-        Return str
+        Return CStr(m_colInitialEncodingString.GetByIndex(int))
     End Function
 
 
@@ -215,10 +209,7 @@ Public Class LanguageCodeTable
             int = 0
         End If
 
-        Dim box As IntBox
-        box = CType(m_colPJCodePage.GetByIndex(int), IntBox)
-
-        Return box.m_Number
+        Return CType(m_colPJCodePage.GetByIndex(int), IntBox).m_Number
     End Function
 
     Public Function GetStringTableOffset(ByVal code As LANGUAGE_CODE) As Integer
@@ -229,10 +220,7 @@ Public Class LanguageCodeTable
             int = 0
         End If
 
-        Dim box As IntBox
-        box = CType(m_colStringTableOffset.GetByIndex(int), IntBox)
-
-        Return box.m_Number
+        Return CType(m_colStringTableOffset.GetByIndex(int), IntBox).m_Number
     End Function
 
 
@@ -244,10 +232,7 @@ Public Class LanguageCodeTable
             int = 0
         End If
 
-        Dim str As String
-        str = CStr(m_colCultureString.GetByIndex(int))
-
-        Return str
+        Return CStr(m_colCultureString.GetByIndex(int))
     End Function
 
     Public Function GetEncodingInt() As Integer
@@ -323,10 +308,7 @@ Public Class LanguageCodeTable
             int = 0
         End If
 
-        Dim str As String
-        str = CStr(m_colLanguageCodeArg.GetByIndex(int))
-
-        Return str
+        Return CStr(m_colLanguageCodeArg.GetByIndex(int))
     End Function
 
 #End Region

@@ -34,14 +34,11 @@ Public Class LateBinding
     ''' </summary>
     Public Function GetDelegate(ByVal procName As String, _
         ByVal delegateType As Type) As System.Delegate
-        Dim tmp As IntPtr = GetProcAddress(hLib, procName)
+        Dim procAddress As IntPtr = GetProcAddress(hLib, procName)
 
-        If (tmp <> IntPtr.Zero) Then
-            Dim d As System.Delegate
-            d = Marshal.GetDelegateForFunctionPointer(tmp, _
+        If (procAddress <> IntPtr.Zero) Then
+            Return Marshal.GetDelegateForFunctionPointer(procAddress, _
                 delegateType)
-
-            Return d
         Else
             Return Nothing
         End If

@@ -248,7 +248,6 @@ Public Class ProfileManeger
         Dim iRes As Integer = -1
 
         Dim status As Integer
-        Dim ErrCode As Integer
         Dim sCate As String
         Dim sSubCate As String
         Dim sVersion As String
@@ -276,8 +275,7 @@ Public Class ProfileManeger
                 Extra = Convert.ToInt32(sExtra, 16)
 
             Catch ex As Exception
-                ErrCode = iRes
-                Return ErrCode
+                Return iRes
             End Try
             If status = 8 Then
                 ' A category of 80 hex or more overflows Integer here. That exception is outside
@@ -496,7 +494,6 @@ Public Class ProfileManeger
         Dim sName As String
         Dim ailsRes(2) As String
         Dim ailsTmp() As String
-        Dim sRet As String()
         Dim ComPos As Integer
         Dim ListCnt As Integer
         Dim jIdx As Integer
@@ -555,8 +552,7 @@ Public Class ProfileManeger
 
             ' A one-element array signals failure to the upper-bound check in GetProfileData.
             Dim Rtnull(0) As String
-            sRet = Rtnull
-            Return sRet
+            Return Rtnull
         End Try
 
     End Function

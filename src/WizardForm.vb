@@ -99,8 +99,7 @@ Public Class WizardForm
     ''' <remarks></remarks>
     Public Property WizardOption() As OptionData
         Get
-            Dim OptionValue As OptionData = m_OptionData
-            Return OptionValue
+            Return m_OptionData
         End Get
         Set(ByVal value As OptionData)
             m_OptionData = value
