@@ -21,12 +21,12 @@ Public Class Panel2
 
         '文字表示要素の高さを調整する
         lblInfoCaseADetail.Height = 68
-        lblInfoCaseBItem1.Height = 17
-        lblInfoCaseBItem1Detail.Height = 17
-        lblInfoCaseBItem2.Height = 17
-        lblInfoCaseBItem2Detail.Height = 17
-        lblInfoCaseBItem3.Height = 17
-        lblInfoCaseBItem3Detail.Height = 17
+        lblInfoCaseBItem1.Height = DEF_STEPLINE_HEIGHT
+        lblInfoCaseBItem1Detail.Height = DEF_STEPLINE_HEIGHT
+        lblInfoCaseBItem2.Height = DEF_STEPLINE_HEIGHT
+        lblInfoCaseBItem2Detail.Height = DEF_STEPLINE_HEIGHT
+        lblInfoCaseBItem3.Height = DEF_STEPLINE_HEIGHT
+        lblInfoCaseBItem3Detail.Height = DEF_STEPLINE_HEIGHT
         lblVRTSupportACSwitchOnDetailed.Height = 34
         lblVRTSupportInpTermDetailed.Height = 51
         lblVRTSupportPJDetailed.Height = 34
@@ -71,9 +71,9 @@ Public Class Panel2
             lblInfo.Text = ResAccess.GetString("StepMsgNotConnection2")
             lblInfoNextCtl.Text = ResAccess.GetString("StepMsgClickNext")
 
-            ' -1008 uses the trigger layout with the detailed labels, -1006 shows a single
-            ' message, and any other value uses the normal checklist.
-            If (WzdCtl.CommResult = -1008) Then
+            ' ErrNotSupportPJ uses the trigger layout with the detailed labels, ErrDriver shows a
+            ' single message, and any other value uses the normal checklist.
+            If (WzdCtl.CommResult = WizardControlInfo.WizardCondition.ErrNotSupportPJ) Then
                 'トリガー手順で復旧対象の場合
                 Call ChangeLayout(0)
 
@@ -106,7 +106,7 @@ Public Class Panel2
                 '画像ファイルの削除
                 picProcedureImage.Visible = False
 
-            ElseIf (WzdCtl.CommResult = -1006) Then
+            ElseIf (WzdCtl.CommResult = WizardControlInfo.WizardCondition.ErrDriver) Then
                 '排他エラーになった場合
                 '案内文要素の表示有無の設定
                 lblInfoCaseADetail.Visible = True

@@ -32,7 +32,7 @@ Public Class Panel5
                 Detail = ResAccess.GetString("StepMsgPressKey")
             End If
             ' Without a key the user is sent to Settings. Refresh after Settings shows the new key.
-            If 0 <= WzdOpt.OutputSwitchKey And WzdOpt.OutputSwitchKey <= 11 Then
+            If OptionData.OutputSwitchKeyVal.F1 <= WzdOpt.OutputSwitchKey And WzdOpt.OutputSwitchKey <= OptionData.OutputSwitchKeyVal.F12 Then
                 Detail = String.Format(Detail, m_KeyNames.GetString("cboOutSwKey.Items" & (WzdOpt.OutputSwitchKey + 1).ToString()))
             Else
                 Detail = ResAccess.GetString("StepMsgNoKey")

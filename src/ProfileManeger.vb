@@ -90,7 +90,7 @@ Public Class ProfileManeger
         ' A language-specific image replaces the default only if that file exists relative to the
         ' current directory, and only in the current language's row.
         arylsNames = GetImageProcedureNameList(LangCodeTbl)
-        For iIndex = 0 To 5
+        For iIndex = 0 To OptionData.PROCEDURE_MAX
             If System.IO.File.Exists(arylsNames(iIndex)) = True Then
                 OptData.ImageProcedureList(LangCodeTbl.CurrentLanguageCode, iIndex) = arylsNames(iIndex)
             End If
@@ -234,8 +234,7 @@ Public Class ProfileManeger
             Return PROFILE_STS.PROFILE_NOTAVAILABLE
         End Try
 
-        ' This is the same value as PROFILE_ISAVAILABLE.
-        Return 0    'OK
+        Return PROFILE_STS.PROFILE_ISAVAILABLE    'OK
 
     End Function
 
@@ -399,7 +398,7 @@ Public Class ProfileManeger
                 ' second, so the language-specific name wins. A missing or empty value keeps the
                 ' earlier one. Only ImageProcedure changes here; ImageProcedureList keeps its
                 ' defaults.
-                For nCntIdx = 0 To 5
+                For nCntIdx = 0 To OptionData.PROCEDURE_MAX
                     sImgKeyBase = "Step" + (nCntIdx + 1).ToString() + "ALL"
                     sImgKey = "Step" + (nCntIdx + 1).ToString() + sLang
                     sCode = IniAccess.GetProfileString(sImgSec, sImgKeyBase, Nothing)

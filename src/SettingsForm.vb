@@ -45,7 +45,7 @@ Public Class SettingsForm
         Me.cboOutSwKey.Items.AddRange(New Object(12) {m_Resources.GetString("cboOutSwKey.Items"), m_Resources.GetString("cboOutSwKey.Items1"), m_Resources.GetString("cboOutSwKey.Items2"), m_Resources.GetString("cboOutSwKey.Items3"), m_Resources.GetString("cboOutSwKey.Items4"), m_Resources.GetString("cboOutSwKey.Items5"), m_Resources.GetString("cboOutSwKey.Items6"), m_Resources.GetString("cboOutSwKey.Items7"), m_Resources.GetString("cboOutSwKey.Items8"), m_Resources.GetString("cboOutSwKey.Items9"), m_Resources.GetString("cboOutSwKey.Items10"), m_Resources.GetString("cboOutSwKey.Items11"), m_Resources.GetString("cboOutSwKey.Items12")})
         ' Keys 0 to 11 select index 1 to 12. A key of -1 or any other out-of-range value falls
         ' back to index 0.
-        If 0 <= OptionData.OutputSwitchKey And OptionData.OutputSwitchKey <= 11 Then
+        If OptionData.OutputSwitchKeyVal.F1 <= OptionData.OutputSwitchKey And OptionData.OutputSwitchKey <= OptionData.OutputSwitchKeyVal.F12 Then
             Me.cboOutSwKey.SelectedIndex = OptionData.OutputSwitchKey + 1
         Else
             Me.cboOutSwKey.SelectedIndex = 0
@@ -84,8 +84,8 @@ Public Class SettingsForm
         iOutSwKey = Me.cboOutSwKey.SelectedIndex - 1
         ' Example: index 5 saves key 4 and index 0 saves -1. No selection gives -2, which is
         ' stored as -1.
-        If iOutSwKey < -1 Or 11 < iOutSwKey Then
-            iOutSwKey = -1
+        If iOutSwKey < OptionData.OutputSwitchKeyVal.NotSetting Or OptionData.OutputSwitchKeyVal.F12 < iOutSwKey Then
+            iOutSwKey = OptionData.OutputSwitchKeyVal.NotSetting
         End If
         OptionData.OutputSwitchKey = iOutSwKey
 

@@ -299,10 +299,11 @@ Public Class WizardForm
         ' CurrentPos reads through it.
         WizardControl = New WizardControlInfo()
         lblErrCode.Text = ""
-        ' AssistFunc 1 maps to unchecked and any other value maps to checked.
+        ' AssistFunc Used maps to unchecked and any other value maps to checked.
         ' chkAssistFunc_CheckedChanged uses the inverse mapping. Checking the box here fires that
-        ' handler during Load, which rewrites AssistFunc to 0 and raises the AssistFunc action.
-        If WizardOption.AssistFunc = 1 Then
+        ' handler during Load, which rewrites AssistFunc to NotUsed and raises the AssistFunc
+        ' action.
+        If WizardOption.AssistFunc = OptionData.UseAssistStatus.Used Then
             chkAssistFunc.Checked = False
         Else
             chkAssistFunc.Checked = True
@@ -415,12 +416,12 @@ Public Class WizardForm
     End Sub
 
     Private Sub chkAssistFunc_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkAssistFunc.CheckedChanged
-        ' Checked maps to 0 and unchecked maps to 1, the inverse of the mapping in
+        ' Checked maps to NotUsed and unchecked maps to Used, the inverse of the mapping in
         ' WizardForm_Load.
         If chkAssistFunc.Checked = True Then
-            WizardOption.AssistFunc = 0
+            WizardOption.AssistFunc = OptionData.UseAssistStatus.NotUsed
         Else
-            WizardOption.AssistFunc = 1
+            WizardOption.AssistFunc = OptionData.UseAssistStatus.Used
         End If
         RaiseEvent WizardUserAction(Me, New WizardActionEventArgs(WizardActionEventArgs.WizardAction.AssistFunc))
     End Sub
@@ -628,12 +629,12 @@ Public Class WizardForm
             .Bottom = (newPosY + Me.Height)
         End With
 
-        IsIn = EnumMonitors.GetDisplayMonitorInfoFromRect(ActiveScreen, ActiveMonitor, 0)
+        IsIn = EnumMonitors.GetDisplayMonitorInfoFromRect(ActiveScreen, ActiveMonitor, EnumMonitors.MONITOR_DEFAULTTONULL)
         ' A rectangle that lies on no monitor returns 0. The form then falls back to
         ' GetDisplayMonitorInfo, so a saved position from a monitor that is no longer attached
         ' still lands on a visible screen.
         If IsIn = 0 Then
-            EnumMonitors.GetDisplayMonitorInfo(0, ActiveMonitor, 1)
+            EnumMonitors.GetDisplayMonitorInfo(0, ActiveMonitor, EnumMonitors.MONITOR_DEFAULTTOPRIMARY)
         End If
 
         ' Set workScreen info from MonitorInfo
