@@ -51,7 +51,7 @@ Public Class AdminVerification
     End Function
 
     Public Function IsAdministratorGroup() As Boolean
-        Dim bBln As Boolean = False
+        Dim bIsAdminGroup As Boolean = False
         Dim strUsers As String = Environment.UserName
         Dim strLocalGroupUsers(-1) As String
         Dim nGroupCount As Integer = 0
@@ -62,11 +62,11 @@ Public Class AdminVerification
         For nGroupIndex = 0 To nGroupCount - 1
             ' Matches only the exact, case-sensitive group name "Administrators".
             If strLocalGroupUsers(nGroupIndex) = "Administrators" Then
-                bBln = True
+                bIsAdminGroup = True
                 Exit For
             End If
         Next nGroupIndex
-        Return bBln
+        Return bIsAdminGroup
     End Function
 
     ''' <summary>
@@ -76,11 +76,11 @@ Public Class AdminVerification
     Private Function UserGetLocalGroups(ByVal strUserName As String, ByRef GroupCount As Integer, ByRef LocalGroupUsers() As String) As Integer
 
         Dim pBuf As IntPtr
-        Dim readby As Integer
+        Dim entriesRead As Integer
         Dim total As Integer
 
         Dim i As Integer
-        Dim rTypes(-1) As LOCALGROUP_USERS_INFO_0
+        Dim groupInfos(-1) As LOCALGROUP_USERS_INFO_0
 
         Dim pFirst As IntPtr
 
@@ -92,7 +92,7 @@ Public Class AdminVerification
                                     0, _
                                     pBuf, _
                                     MAX_PREFERRED_LENGTH, _
-                                    readby, _
+                                    entriesRead, _
                                     total)
 
         If RetVal = NET_API_STATUS.NERR_Success OrElse _
@@ -100,18 +100,18 @@ Public Class AdminVerification
             'データを取得できた場合の処理
             pFirst = pBuf
 
-            ReDim rTypes(readby)
-            ' ReDim takes an upper bound, so the array holds readby + 1 slots. GroupCount tells
-            ' how many of them are filled.
-            ReDim Preserve LocalGroupUsers(readby)
+            ReDim groupInfos(entriesRead)
+            ' ReDim takes an upper bound, so the array holds entriesRead + 1 slots. GroupCount
+            ' tells how many of them are filled.
+            ReDim Preserve LocalGroupUsers(entriesRead)
             GroupCount = 0
 
-            For i = 0 To readby - 1
+            For i = 0 To entriesRead - 1
                 ' Stops reading if the buffer pointer is null.
                 If pBuf = IntPtr.Zero Then
                     Exit For
                 End If
-                rTypes(i) = CType(Marshal.PtrToStructure(pBuf, _
+                groupInfos(i) = CType(Marshal.PtrToStructure(pBuf, _
                                 GetType(LOCALGROUP_USERS_INFO_0)), _
                                 LOCALGROUP_USERS_INFO_0)
                 ' Each entry is one fixed-size record holding a string pointer, so the pointer
@@ -119,7 +119,7 @@ Public Class AdminVerification
                 pBuf = New IntPtr(pBuf.ToInt64 + _
                     Marshal.SizeOf(GetType(LOCALGROUP_USERS_INFO_0)))
                 '配列にグループ名を格納
-                LocalGroupUsers(i) = rTypes(i).strGroupname
+                LocalGroupUsers(i) = groupInfos(i).strGroupname
                 GroupCount = GroupCount + 1
             Next i
             ' The names were copied out above, so the buffer that the API allocated is freed.

@@ -158,10 +158,10 @@ Public Class AssistIniManager
     ''' </summary>
     Public Sub New()
         Dim sPath As String
-        Dim AssistIniFilePath As String = _
+        Dim CommonAppDataPath As String = _
             Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
-        Console.WriteLine("CommonApplicationDataPath: {0}", AssistIniFilePath)
-        sPath = AssistIniFilePath + FILEPATHHOME
+        Console.WriteLine("CommonApplicationDataPath: {0}", CommonAppDataPath)
+        sPath = CommonAppDataPath + FILEPATHHOME
         m_Ini = New IniFileAccess(sPath, PROFILENAME)
         LoadAssistParameter()
     End Sub

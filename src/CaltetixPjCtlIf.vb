@@ -19,8 +19,8 @@ Public Class CaltetixPjCtlIf
     Private Delegate Function PJCommDevOpenDelegate(ByVal Device As Integer, ByRef Name As Byte, ByRef NumStr As Byte, ByVal Blocking As Integer) As Integer
     Private FuncPJCommDevOpen As PJCommDevOpenDelegate
 
-    'System.Int32 PJGetStatus(System.Int32 DevId, ref System.Int32 StsPower, ref System.Int32 StaSignal, ref System.Int32 StsPicmute, ref System.Int32 StsSndMute, ref System.Int32 StsOsdMute);
-    Private Delegate Function PJGetStatusDelegate(ByVal DevId As Integer, ByRef StsPower As Integer, ByRef StaSignal As Integer, ByRef StsPicmute As Integer, ByRef StsSndMute As Integer, ByRef StsOsdMute As Integer) As Integer
+    'System.Int32 PJGetStatus(System.Int32 DevId, ref System.Int32 StsPower, ref System.Int32 StsSignal, ref System.Int32 StsPicmute, ref System.Int32 StsSndMute, ref System.Int32 StsOsdMute);
+    Private Delegate Function PJGetStatusDelegate(ByVal DevId As Integer, ByRef StsPower As Integer, ByRef StsSignal As Integer, ByRef StsPicmute As Integer, ByRef StsSndMute As Integer, ByRef StsOsdMute As Integer) As Integer
     Private FuncPJGetStatus As PJGetStatusDelegate
 
     'System.Int32 PJSetPower(System.Int32 DevId, System.Int32 Status);
@@ -125,8 +125,8 @@ Public Class CaltetixPjCtlIf
         Return FuncPJCommDevOpen(Device, Name, NumStr, Blocking)
     End Function
 
-    Public Function PJGetStatus(ByVal DevId As Integer, ByRef StsPower As Integer, ByRef StaSignal As Integer, ByRef StsPicmute As Integer, ByRef StsSndMute As Integer, ByRef StsOsdMute As Integer) As Integer
-        Return FuncPJGetStatus(DevId, StsPower, StaSignal, StsPicmute, StsSndMute, StsOsdMute)
+    Public Function PJGetStatus(ByVal DevId As Integer, ByRef StsPower As Integer, ByRef StsSignal As Integer, ByRef StsPicmute As Integer, ByRef StsSndMute As Integer, ByRef StsOsdMute As Integer) As Integer
+        Return FuncPJGetStatus(DevId, StsPower, StsSignal, StsPicmute, StsSndMute, StsOsdMute)
     End Function
 
     Public Function PJSetPower(ByVal DevId As Integer, ByVal Status As Integer) As Integer

@@ -26,7 +26,7 @@ Friend Module EnumMonitors
 	' If the monitor is not found, the function returns a handle to the display monitor
 	' that is nearest to the poit.
 	'</summary>
-	Public Const MONITOR_DEFAULTTOEAREST As Short = 2
+	Public Const MONITOR_DEFAULTTONEAREST As Short = 2
 	'''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
 	Public Structure POINTAPI
@@ -45,7 +45,7 @@ Friend Module EnumMonitors
 		Dim Bottom As Integer
 	End Structure
 
-	Public Const CCHEVICENAME As Short = 31
+	Public Const CCHDEVICENAME As Short = 31
 	Public Const MONITORINFOF_PRIMARY As Short = 1
 
 	<StructLayout(LayoutKind.Sequential)> _
@@ -55,7 +55,7 @@ Friend Module EnumMonitors
 		Dim rcWork As monRECT
 		Dim dwFlags As Integer
 		<VBFixedString(31), _
-		MarshalAs(UnmanagedType.ByValArray, SizeConst:=CCHEVICENAME)> Public szDevice() As Char
+		MarshalAs(UnmanagedType.ByValArray, SizeConst:=CCHDEVICENAME)> Public szDevice() As Char
 	End Structure
 
 	''' <summary>

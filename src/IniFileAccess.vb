@@ -23,17 +23,17 @@ Public Class IniFileAccess
     End Property
 
 
-    Public Function GetProfileString(ByVal SelectionName As String, ByVal KeyName As String, ByVal DefaultValue As String) As String
+    Public Function GetProfileString(ByVal SectionName As String, ByVal KeyName As String, ByVal DefaultValue As String) As String
         ' Values longer than 1023 characters come back cut short, because the 1024-character
         ' buffer includes the terminating null.
         Dim NewString As StringBuilder = New StringBuilder(1024)
-        GetPrivateProfileString(SelectionName, KeyName, DefaultValue, NewString, NewString.Capacity, IniFilePath)
+        GetPrivateProfileString(SectionName, KeyName, DefaultValue, NewString, NewString.Capacity, IniFilePath)
 
         Return NewString.ToString
     End Function
 
-    Public Function GetProfileInt(ByVal SelectionName As String, ByVal KeyName As String, ByVal DefaultValue As Integer) As Integer
-        Dim CodeInt As Integer = GetPrivateProfileInt(SelectionName, KeyName, DefaultValue, IniFilePath)
+    Public Function GetProfileInt(ByVal SectionName As String, ByVal KeyName As String, ByVal DefaultValue As Integer) As Integer
+        Dim CodeInt As Integer = GetPrivateProfileInt(SectionName, KeyName, DefaultValue, IniFilePath)
         ' A stored 0 can never be read back. The API returns 0 both for a literal 0 and for
         ' non-numeric text, and both are replaced by DefaultValue.
         If (CodeInt = 0) Then
@@ -42,22 +42,22 @@ Public Class IniFileAccess
         Return CodeInt
     End Function
 
-    Public Function GetProfileSection(ByVal SelectionName As String, ByRef StrData() As String) As Integer
+    Public Function GetProfileSection(ByVal SectionName As String, ByRef StrData() As String) As Integer
         Dim result As Integer
         Dim wStr As New StringBuilder(32767)
         Dim hMem As IntPtr
-        Dim sWorData As String
+        Dim sSectionData As String
         Dim Ret As Integer
         Try
             ' The size passed counts characters, so the block holds 32767 of them.
             hMem = Marshal.AllocHGlobal(32767 * Marshal.SystemDefaultCharSize)
-            Ret = GetPrivateProfileSection(SelectionName, hMem, 32767, IniFilePath)
+            Ret = GetPrivateProfileSection(SectionName, hMem, 32767, IniFilePath)
             If Ret <> 0 Then
                 ' Ret counts the characters copied, leaving out only the final null. Taking Ret -
                 ' 1 drops the last entry's terminator, so Split leaves no empty trailing element.
                 ' For example, "a=1\0b=2\0" gives Ret 8; 7 characters split into two entries.
-                sWorData = Marshal.PtrToStringAuto(hMem, Ret - 1)
-                StrData = Split(sWorData, ControlChars.NullChar)
+                sSectionData = Marshal.PtrToStringAuto(hMem, Ret - 1)
+                StrData = Split(sSectionData, ControlChars.NullChar)
                 result = UBound(StrData) + 1
             Else
                 ' A missing or empty section returns 0 and leaves StrData unchanged.
@@ -74,9 +74,9 @@ Public Class IniFileAccess
         Return result
     End Function
 
-    Public Function WriteProfileString(ByVal SelectionName As String, ByVal KeyName As String, ByVal SetValue As String) As Boolean
+    Public Function WriteProfileString(ByVal SectionName As String, ByVal KeyName As String, ByVal SetValue As String) As Boolean
         Dim ret As Boolean
-        Dim retInt As Integer = WritePrivateProfileString(SelectionName, KeyName, SetValue, IniFilePath)
+        Dim retInt As Integer = WritePrivateProfileString(SectionName, KeyName, SetValue, IniFilePath)
         If (retInt = 0) Then
             ret = False
         Else

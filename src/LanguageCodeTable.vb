@@ -178,61 +178,61 @@ Public Class LanguageCodeTable
     ''' failing.
     ''' </summary>
     Public Function GetEncodingInt(ByVal code As LANGUAGE_CODE) As Integer
-        Dim int As Integer
-        int = m_colInitialEncodingInt.IndexOfKey(code)
+        Dim Index As Integer
+        Index = m_colInitialEncodingInt.IndexOfKey(code)
 
-        If int < 0 Then
-            int = 0
+        If Index < 0 Then
+            Index = 0
         End If
 
-        Return CType(m_colInitialEncodingInt.GetByIndex(int), IntBox).m_Number
+        Return CType(m_colInitialEncodingInt.GetByIndex(Index), IntBox).m_Number
     End Function
 
 
     Public Function GetEncodingString(ByVal code As LANGUAGE_CODE) As String
-        Dim int As Integer
-        int = m_colInitialEncodingString.IndexOfKey(code)
+        Dim Index As Integer
+        Index = m_colInitialEncodingString.IndexOfKey(code)
 
-        If int < 0 Then
-            int = 0
+        If Index < 0 Then
+            Index = 0
         End If
 
-        Return CStr(m_colInitialEncodingString.GetByIndex(int))
+        Return CStr(m_colInitialEncodingString.GetByIndex(Index))
     End Function
 
 
     Public Function GetPJCodePage(ByVal code As LANGUAGE_CODE) As Integer
-        Dim int As Integer
-        int = m_colPJCodePage.IndexOfKey(code)
+        Dim Index As Integer
+        Index = m_colPJCodePage.IndexOfKey(code)
 
-        If int < 0 Then
-            int = 0
+        If Index < 0 Then
+            Index = 0
         End If
 
-        Return CType(m_colPJCodePage.GetByIndex(int), IntBox).m_Number
+        Return CType(m_colPJCodePage.GetByIndex(Index), IntBox).m_Number
     End Function
 
     Public Function GetStringTableOffset(ByVal code As LANGUAGE_CODE) As Integer
-        Dim int As Integer
-        int = m_colStringTableOffset.IndexOfKey(code)
+        Dim Index As Integer
+        Index = m_colStringTableOffset.IndexOfKey(code)
 
-        If int < 0 Then
-            int = 0
+        If Index < 0 Then
+            Index = 0
         End If
 
-        Return CType(m_colStringTableOffset.GetByIndex(int), IntBox).m_Number
+        Return CType(m_colStringTableOffset.GetByIndex(Index), IntBox).m_Number
     End Function
 
 
     Public Function GetCultureString(ByVal code As LANGUAGE_CODE) As String
-        Dim int As Integer
-        int = m_colCultureString.IndexOfKey(code)
+        Dim Index As Integer
+        Index = m_colCultureString.IndexOfKey(code)
 
-        If int < 0 Then
-            int = 0
+        If Index < 0 Then
+            Index = 0
         End If
 
-        Return CStr(m_colCultureString.GetByIndex(int))
+        Return CStr(m_colCultureString.GetByIndex(Index))
     End Function
 
     Public Function GetEncodingInt() As Integer
@@ -301,14 +301,14 @@ Public Class LanguageCodeTable
     ''' Reverse of SetLanguageCodeByArg. An unknown code returns "ENG".
     ''' </summary>
     Public Function GetArgLanguageCodeString(ByVal code As LANGUAGE_CODE) As String
-        Dim int As Integer
-        int = m_colLanguageCodeArg.IndexOfKey(code)
+        Dim Index As Integer
+        Index = m_colLanguageCodeArg.IndexOfKey(code)
 
-        If int < 0 Then
-            int = 0
+        If Index < 0 Then
+            Index = 0
         End If
 
-        Return CStr(m_colLanguageCodeArg.GetByIndex(int))
+        Return CStr(m_colLanguageCodeArg.GetByIndex(Index))
     End Function
 
 #End Region

@@ -29,7 +29,7 @@ Public Class ProfileManeger
     Private Const KeyExtraVersion As String = "ExtraVersion"
 
     Private Const KeyPictureImage As String = "PictureImage"
-    Private Const KeyInputConut As String = "Count"
+    Private Const KeyInputCount As String = "Count"
     Private Const KeyInputCode As String = "Code"
     Private Const KeyInputName As String = "Name"
     Private Const KeyInputCodeStr As String = "InputCode"
@@ -193,7 +193,7 @@ Public Class ProfileManeger
                 ' PROFILE_NOTAVAILABLE.
                 iComPos = sBufKeys(nCntIdx).IndexOf("=")
                 sMagicCode = sBufKeys(nCntIdx).Substring(0, iComPos)
-                nMdlCode = IsEffectMdlCode(sMagicCode)
+                nMdlCode = GetEffectMdlCode(sMagicCode)
                 ' Keys that are not 6 or 8 hex digits are skipped without error.
                 If nMdlCode <> -1 Then
                     arynMdlCode(nMdlCnt) = nMdlCode
@@ -242,11 +242,11 @@ Public Class ProfileManeger
     ''' Packs a 6- or 8-digit hex key into one Integer, or returns -1. "0A0102" gives 10*65536 +
     ''' 1*256 + 2 = 655618. A 6-digit result is never negative, so -1 cannot collide with it.
     ''' </summary>
-    Private Function IsEffectMdlCode(ByVal sMdlCode As String) As Integer
+    Private Function GetEffectMdlCode(ByVal sMdlCode As String) As Integer
 
         Dim iRes As Integer = -1
 
-        Dim status As Integer
+        Dim iLen As Integer
         Dim sCate As String
         Dim sSubCate As String
         Dim sVersion As String
@@ -256,12 +256,12 @@ Public Class ProfileManeger
         Dim Version As Integer
         Dim Extra As Integer
 
-        status = sMdlCode.Length
-        If (status = 6) Or (status = 8) Then
+        iLen = sMdlCode.Length
+        If (iLen = 6) Or (iLen = 8) Then
             sCate = sMdlCode.Substring(0, 2)
             sSubCate = sMdlCode.Substring(2, 2)
             sVersion = sMdlCode.Substring(4, 2)
-            If status = 8 Then
+            If iLen = 8 Then
                 sExtra = sMdlCode.Substring(6, 2)
             Else
                 sExtra = "FF"
@@ -276,7 +276,7 @@ Public Class ProfileManeger
             Catch ex As Exception
                 Return iRes
             End Try
-            If status = 8 Then
+            If iLen = 8 Then
                 ' A category of 80 hex or more overflows Integer here. That exception is outside
                 ' the Try and reaches the caller's handler.
                 iRes = Category * 16777216 + SubCate * 65536 + Version * 256 + Extra

@@ -6,7 +6,7 @@ Public Class SettingsForm
 
     Private m_OptionData As OptionData = Nothing
     Private m_Resources As ResourceAccess = Nothing
-    Private m_Resources2 As ResourceAccess = Nothing
+    Private m_CommonResources As ResourceAccess = Nothing
 
     Public Property OptionData() As OptionData
         Get
@@ -19,7 +19,7 @@ Public Class SettingsForm
 
     Public Sub New()
         m_Resources = New ResourceAccess("SettingsForm")
-        m_Resources2 = New ResourceAccess("VirtualRemoteToolAssist")
+        m_CommonResources = New ResourceAccess("VirtualRemoteToolAssist")
 
         InitializeComponent()
     End Sub
@@ -28,7 +28,7 @@ Public Class SettingsForm
     Private Sub SettingsForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' CommonFontSize must parse as a Single in the current culture, or Load throws.
         Dim fontCommon As System.Drawing.Font = _
-            New Drawing.Font(m_Resources2.GetString("CommonFontName"), Single.Parse(m_Resources2.GetString("CommonFontSize")), Drawing.FontStyle.Regular)
+            New Drawing.Font(m_CommonResources.GetString("CommonFontName"), Single.Parse(m_CommonResources.GetString("CommonFontSize")), Drawing.FontStyle.Regular)
 
         'フォントを設定する
         Call CommonLib.FormFontInit(Me, fontCommon)

@@ -11,14 +11,14 @@ Friend Module StartUp
 
     <STAThread()> _
     Public Sub Main()
-        Dim r As Boolean
+        Dim createdNew As Boolean
 
         '二重起動しないように排他処理を行う
         'ミューテックス オブジェクトを作成する
-        _mutex = New Mutex(True, _MUTEXNAME, r)
+        _mutex = New Mutex(True, _MUTEXNAME, createdNew)
         ' False when another process already created the named mutex; this copy then exits without
         ' a window.
-        If Not r Then
+        If Not createdNew Then
             '既に、二重起動していると判断する
             Console.WriteLine("多重起動！")
             Exit Sub

@@ -8,7 +8,7 @@ Imports Microsoft.VisualBasic
 ''' </summary>
 Public Class WizardControlInfo
 
-#Region "Fielde"
+#Region "Field"
     ' Current step
     Private m_CurrentStep As CurrentStepVal
     ' Communication result

@@ -351,8 +351,8 @@ Public Class WizardForm
         For iLoop As Integer = 0 To m_Panels.Count - 1
             m_Panels(iLoop).Dispose()
         Next
-        Dim obj As RegAssistManager = New RegAssistManager()
-        obj.SetLastPosition(Me.Left, Me.Top)
+        Dim RegAssist As RegAssistManager = New RegAssistManager()
+        RegAssist.SetLastPosition(Me.Left, Me.Top)
         ' This is raised on every close that is not cancelled, whatever the CloseReason.
         RaiseEvent WizardUserAction(Me, New WizardActionEventArgs(WizardActionEventArgs.WizardAction.CloseExit))
     End Sub
@@ -609,14 +609,14 @@ Public Class WizardForm
     
 
     Private Sub SetMainFormPosition(ByVal DefPoint As Point)
-        Dim IsIn As Integer
+        Dim hMonitor As Integer
         Dim newPosX As Integer = DefPoint.X
         Dim newPosY As Integer = DefPoint.Y
         Dim ActiveScreen As EnumMonitors.monRECT
         Dim Dest As EnumMonitors.monRECT
 
-        Dim obj As RegAssistManager = New RegAssistManager()
-        obj.GetLastPosition(newPosX, newPosY)
+        Dim RegAssist As RegAssistManager = New RegAssistManager()
+        RegAssist.GetLastPosition(newPosX, newPosY)
 
         ' Get Active monitor info
         Dim ActiveMonitor As New EnumMonitors.MONITORINFOEX()
@@ -629,11 +629,11 @@ Public Class WizardForm
             .Bottom = (newPosY + Me.Height)
         End With
 
-        IsIn = EnumMonitors.GetDisplayMonitorInfoFromRect(ActiveScreen, ActiveMonitor, EnumMonitors.MONITOR_DEFAULTTONULL)
+        hMonitor = EnumMonitors.GetDisplayMonitorInfoFromRect(ActiveScreen, ActiveMonitor, EnumMonitors.MONITOR_DEFAULTTONULL)
         ' A rectangle that lies on no monitor returns 0. The form then falls back to
         ' GetDisplayMonitorInfo, so a saved position from a monitor that is no longer attached
         ' still lands on a visible screen.
-        If IsIn = 0 Then
+        If hMonitor = 0 Then
             EnumMonitors.GetDisplayMonitorInfo(0, ActiveMonitor, EnumMonitors.MONITOR_DEFAULTTOPRIMARY)
         End If
 

@@ -117,13 +117,13 @@ int PJCommDevGetLastError(int DevId)
     return pj.last_error;
 }
 
-/* StsPower 1: running; StaSignal 1: the computer's signal on the input selected. */
-int PJGetStatus(int DevId, int *StsPower, int *StaSignal, int *StsPicmute, int *StsSndMute, int *StsOsdMute)
+/* StsPower 1: running; StsSignal 1: the computer's signal on the input selected. */
+int PJGetStatus(int DevId, int *StsPower, int *StsSignal, int *StsPicmute, int *StsSndMute, int *StsOsdMute)
 {
     (void)DevId;
     advance();
     *StsPower = pj.power == RUNNING;
-    *StaSignal = pj.power == RUNNING && pj.input == env("PJSIM_SIGNAL", 1);
+    *StsSignal = pj.power == RUNNING && pj.input == env("PJSIM_SIGNAL", 1);
     *StsPicmute = pj.picmute;
     *StsSndMute = 0;
     *StsOsdMute = 0;
