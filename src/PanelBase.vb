@@ -88,7 +88,7 @@ Public Class PanelBase
       If (WzdCtl.CommResult < 0) Then                                                                 ' Result Error
         ' Only results from -999 to -1 show a dialog here; zero and positive results show nothing,
         ' and -1000 and below are left to other handling.
-        If (WzdCtl.CommResult > WizardControlInfo.WizardCondition.ErrPjSepa) Then                                                           ' Not FW Error
+        If (WzdCtl.CommResult > WizardControlInfo.WizardCondition.ErrPjSepa) Then                     ' Not FW Error
 
           Dim ErrMsgCaption As String = ResAccess.GetString("CommonAppName")
           Dim ErrMsgString As String = GetErrorMsgString(WzdCtl.ErrCode, WzdCtl.ErrCodeDetail)
